@@ -15,7 +15,7 @@ Partial Public Class frmMain
     '* Summary：Form Closing時の処理
     '**************************************************
 
-    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' キーボードフックを解除する
         Keyboard.UnhookKeyboard()
 
@@ -41,7 +41,7 @@ Partial Public Class frmMain
     '* Summary：Form Load時の処理
     '**************************************************
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim h As Integer
         Dim row As Integer
 
@@ -181,7 +181,7 @@ Partial Public Class frmMain
 
         KeyboardCallback = Keyboard.CallNextHookEx(Keyboard.KeyboardHandle, Code, wParam, lParam)
     End Function
-    Private Sub Form1_Move(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Move
         chkRankingView.Refresh()
     End Sub
 
@@ -593,6 +593,21 @@ Partial Public Class frmMain
         If radioViewRivalGraph_Plot.Checked Then
             pctRankingGraph.Refresh()
         End If
+    End Sub
+
+    '**************************************************
+    '* Operation：pctRankingGraph_MouseDown
+    '*--------------------------------------------------
+    '* Target：pctRankingGraph
+    '*--------------------------------------------------
+    '* Summary：プロットのドラッグ開始
+    '**************************************************
+    Private Sub pctRankingGraph_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pctRankingGraph.MouseDown
+        Select Case e.Button
+            Case MouseButtons.Middle
+                m_bPlotDrag = True
+                m_pntPlotBase = pctRankingGraph.PointToScreen(New Drawing.Point(e.X, e.Y)) - CType(m_pntPlot, Drawing.Size)
+        End Select
     End Sub
 
     '**************************************************

@@ -11,6 +11,33 @@ Partial Public Class frmMain
 
 #Region " Windows フォーム デザイナー生成コード "
 
+    Public Sub New()
+        MyBase.New()
+
+        'この呼び出しは Windows フォーム デザイナで必要です。
+        InitializeComponent()
+
+        'InitializeComponent() 呼び出しの後で初期化処理を追加してください。
+        ' グリッドのカラム: カラム名, データ型, 初期値
+        m_GridViewColumns = New Object(,) { _
+            {"Order", GetType(String), ""}, {"Name", GetType(String), ""}, {"ID", GetType(Integer), 0}, _
+            {"Clear", GetType(String), ""}, {"ClearNum", GetType(Integer), 0}, _
+            {"Rank", GetType(String), ""}, {"RankNum", GetType(Integer), 0}, _
+            {"PTS", GetType(Integer), 0}, {"JPTS", GetType(Integer), 0}, {"EXPTS", GetType(Integer), 0}, _
+            {"Combo", GetType(Integer), 0}, {"JG", GetType(Integer), 0}, {"GR", GetType(Integer), 0}, _
+            {"GO", GetType(Integer), 0}, {"BA", GetType(Integer), 0}, {"PO", GetType(Integer), 0}, _
+            {"BP", GetType(Integer), 0}, {"O1", GetType(String), ""}, {"O2", GetType(String), ""}, _
+            {"O3", GetType(String), ""}, {"O4", GetType(String), ""}, _
+            {"Date", GetType(Date), DBNull.Value}, {"Comment", GetType(String), ""}}
+        m_VsRivalStatus = New ArrayList
+        m_MyScoreFilter = New FilterInfo
+        m_RankingFilter = New FilterInfo
+        m_cc = New Net.CookieContainer
+        ' キャッシュファイルと同じShift_JIS
+        m_encoder = Encoding.GetEncoding(932)
+        m_PlotScale = 1
+    End Sub
+
     'Form は、コンポーネント一覧に後処理を実行するために dispose をオーバーライドします。
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Managed components are released only on an explicit Dispose. On the finalizer path they
