@@ -1,0 +1,81 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts frmMain as the program does, in the test's output folder, which holds bms_data and
+''' config.ini. Each test lays down its own config.ini, Rival.xml and cache files first.
+''' </summary>
+Module TestHelper
+    Public ReadOnly AppDir As String = frmMain.GetAppPath()
+    Public ReadOnly Sjis As Encoding = Encoding.GetEncoding(932)
+
+    Public Sub Reset(Optional ByVal ini As String = "", Optional ByVal rivals As String() = Nothing)
+        Directory.SetCurrentDirectory(AppDir)
+        File.WriteAllText(Path.Combine(AppDir, "config.ini"), "[zalnedexIRmemo PE]" & vbLf & ini)
+        For Each d As String In New String() {"bms_data/my_score", "bms_data/ranking_score"}
+            If Directory.Exists(d) Then Directory.Delete(d, True)
+            Directory.CreateDirectory(d)
+        Next
+        If File.Exists("Rival.xml") Then File.Delete("Rival.xml")
+        If rivals IsNot Nothing Then
+            Dim xml As New StringBuilder("<DataSet_RivalMng>" & vbLf)
+            For Each r As String In rivals
+                Dim p() As String = r.Split(":"c)
+                xml.Append("<tblRival><RivalID>" & p(0) & "</RivalID><Active>" & p(1) & "</Active></tblRival>" & vbLf)
+            Next
+            File.WriteAllText("Rival.xml", xml.ToString & "</DataSet_RivalMng>")
+        End If
+    End Sub
+
+    Public Function StartMain() As frmMain
+        Dim f As New frmMain
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Public Function Ini(ByVal key As String) As String
+        For Each line As String In File.ReadAllLines(Path.Combine(AppDir, "config.ini"))
+            If line.StartsWith(key & "=") Then Return line.Substring(key.Length + 1)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A private member of the form (method, field or property).</summary>
+    Public Function Call_(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim m As MethodInfo = target.GetType().GetMethod(name, flags)
+        If m IsNot Nothing Then Return m.Invoke(target, args)
+        Dim fi As FieldInfo = target.GetType().GetField(name, flags)
+        If args.Length = 1 Then fi.SetValue(target, args(0)) : Return Nothing
+        Return fi.GetValue(target)
+    End Function
+
+    ''' <summary>A score cache line as Save_BmsScore writes it.</summary>
+    Public Function ScoreLine(ByVal rank As Integer, ByVal clear As String, ByVal player As String, ByVal pts As Integer, ByVal rk As String, ByVal jg As Integer, ByVal gr As Integer, ByVal bp As Integer, ByVal day As Date, Optional ByVal scoreid As Long = 0, Optional ByVal comment As String = "") As String
+        Return String.Join(",", New String() {rank, clear, player, pts, pts \ 2, jg * 2 + gr, 100, rk, jg, gr, 10, bp - 2, 2, bp, "", "", "", "", CStr(day), scoreid, comment})
+    End Function
+
+    Public Sub WriteCache(ByVal folder As String, ByVal id As Integer, ByVal ParamArray lines() As String)
+        File.WriteAllText("bms_data/" & folder & "/" & id & ".dat", String.Join(vbCrLf, lines) & vbCrLf, Sjis)
+    End Sub
+
+    ''' <summary>Closes the next modal box that opens, after running what it is given on it.</summary>
+    Public Sub AnswerNextDialog(ByVal answer As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then
+                                       t.Stop()
+                                       answer(f)
+                                       If f.Visible Then f.Close()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+End Module
