@@ -388,6 +388,8 @@ Partial Public Class frmMain
         bms_score_list = Load_ListData(FileName)
         For Each list In bms_score_list
             bms_score_set = Nothing
+            ' スコアの無い曲に前の曲の値が残らないように
+            save_bms_score = Nothing
             With list
                 lblStateInfo.Text = .Name
                 lblStateInfo.Refresh()

@@ -147,8 +147,8 @@ Partial Public Class frmMain
     Protected Const ListFileName As String = "group.dat"
     Protected Const NewListFileName As String = "BmsList.dat"
     'マイスコア保存フォルダ
-    Protected Const MyScoreDir As String = "bms_data\\my_score\\"
-    Protected Const RankingScoreDir As String = "bms_data\\ranking_score\\"
+    Protected Const MyScoreDir As String = "bms_data/my_score/"
+    Protected Const RankingScoreDir As String = "bms_data/ranking_score/"
     'iniファイル
     Protected Const IniFileName As String = "\\config.ini"
     ''WebCrawler用定数

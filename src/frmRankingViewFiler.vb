@@ -15,7 +15,7 @@ Public Class frmRankingViewFiler
     Protected m_FilterInfo As FilterInfo
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Me.Hide()
+        Me.Close()
         bResult = True
 
         ' The comparison is stored as the combo index: 0 none, 1 equal, 2 except, 3 above, 4
@@ -72,7 +72,7 @@ Public Class frmRankingViewFiler
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Cancel leaves the filter object untouched.
-        Me.Hide()
+        Me.Close()
         bResult = False
     End Sub
 

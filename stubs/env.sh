@@ -1,5 +1,6 @@
 # Builds the native stand-ins (kernel32.c, user32.c) into stubs/lib and sets what the program
-# needs to find them under Mono. Source it: . stubs/env.sh
+# needs under Mono: the stand-ins' paths and MONO_IOMAP for its backslash paths.
+# Source it: . stubs/env.sh
 STUBS_DIR="$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)"
 mkdir -p "$STUBS_DIR/lib"
 gcc -shared -fPIC -O2 -o "$STUBS_DIR/lib/libkernel32stub.so" "$STUBS_DIR/kernel32.c"

@@ -13,6 +13,9 @@ Module TestHelper
     Public ReadOnly Sjis As Encoding = Encoding.GetEncoding(932)
 
     Public Sub Reset(Optional ByVal ini As String = "", Optional ByVal rivals As String() = Nothing)
+        For Each tm As Timer In Timers
+            tm.Stop()
+        Next
         Directory.SetCurrentDirectory(AppDir)
         File.WriteAllText(Path.Combine(AppDir, "config.ini"), "[zalnedexIRmemo PE]" & vbLf & ini)
         For Each d As String In New String() {"bms_data/my_score", "bms_data/ranking_score"}
@@ -63,19 +66,54 @@ Module TestHelper
         File.WriteAllText("bms_data/" & folder & "/" & id & ".dat", String.Join(vbCrLf, lines) & vbCrLf, Sjis)
     End Sub
 
-    ''' <summary>Closes the next modal box that opens, after running what it is given on it.</summary>
-    Public Sub AnswerNextDialog(ByVal answer As Action(Of Form))
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
-                                       t.Stop()
-                                       answer(f)
-                                       If f.Visible Then f.Close()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
+    Private ReadOnly Timers As New List(Of Timer)
+
+    ''' <summary>Answers the next modal box of type T, then closes it if it is still open.</summary>
+    Public Sub AnswerNextDialog(Of T As Form)(ByVal answer As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        Timers.Add(tm)
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If f.Modal AndAlso f.Visible AndAlso TypeOf f Is T Then
+                                        tm.Stop()
+                                        Try
+                                            answer(CType(f, T))
+                                        Finally
+                                            If f.Visible Then f.Close()
+                                        End Try
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
     End Sub
+End Module
+
+Module Scores
+    ''' <summary>
+    ''' alice's own scores of songs 101 and 102 (level ★1 of the first group) and the ID ranking of
+    ''' song 101, as cache files; then the form is started logged out with PlayerID alice.
+    ''' </summary>
+    Public Function StartWithScores(Optional ByVal ini As String = "", Optional ByVal rivals As String() = Nothing) As frmMain
+        Reset("PlayerID=alice" & vbLf & ini, rivals)
+        WriteCache("my_score", 101, ScoreLine(1, "○", "alice", 150000, "A", 500, 200, 12, #12/1/2026#, 11, "first"))
+        WriteCache("my_score", 102, ScoreLine(1, "★", "alice", 180000, "S", 700, 100, 3, #12/2/2026#, 12, ""))
+        WriteCache("ranking_score", 101, _
+                   ScoreLine(1, "★", "bob", 160000, "AA", 600, 150, 8, #11/30/2026#), _
+                   ScoreLine(2, "○", "alice", 150000, "A", 500, 200, 12, #12/1/2026#), _
+                   ScoreLine(3, "×", "carol", 140000, "B", 450, 220, 30, #11/29/2026#))
+        Dim f As frmMain = StartMain()
+        f.TreeBmsGroupList.SelectedNode = f.TreeBmsGroupList.Nodes(0).Nodes(1)
+        f.DataGrid1.CurrentCell = f.DataGrid1(3, 0)
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Public Function Column(ByVal grid As DataGridView, ByVal name As String) As List(Of String)
+        Dim values As New List(Of String)
+        For Each r As DataGridViewRow In grid.Rows
+            values.Add(CStr(r.Cells(name).FormattedValue))
+        Next
+        Return values
+    End Function
 End Module
