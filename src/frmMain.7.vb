@@ -47,12 +47,11 @@ Partial Public Class frmMain
                     ' comment layout.
                     If pSC >= 0 Then
                         pSC += Len("scoreid=")
-                        pEC = strArray(j).IndexOfAny(""" target=", pSC + 1)
-                        ' The character right after "scoreid=" is skipped. IndexOfAny treats its
-                        ' string as a set of single characters, so the number ends at the first
-                        ' quote, space or any of those letters. A non-numeric value throws and
-                        ' ends the whole parse.
-                        bms_score.Scoreid = CInt(New String(strArray(j).ToCharArray(pSC + 1, pEC - pSC - 1)))
+                        pEC = strArray(j).IndexOfAny(""" target=", pSC)
+                        ' IndexOfAny treats its string as a set of single characters, so the
+                        ' number ends at the first quote, space or any of those letters. A
+                        ' non-numeric value throws and ends the whole parse.
+                        bms_score.Scoreid = CInt(New String(strArray(j).ToCharArray(pSC, pEC - pSC)))
                     Else
                         bms_score.Scoreid = 0
                     End If

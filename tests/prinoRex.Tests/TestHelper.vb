@@ -117,3 +117,35 @@ Module Scores
         Return values
     End Function
 End Module
+
+''' <summary>
+''' The site stand-in on a free loopback port, with a copy of its data file, and the settings
+''' pointed at it.
+''' </summary>
+Public Class SiteFixture
+    Implements IDisposable
+    Public ReadOnly Server As site.SiteServer
+    Public ReadOnly DataFile As String = Path.GetTempFileName()
+
+    Public Sub New()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        File.Copy(Path.Combine(AppDir, "site.dat"), DataFile, True)
+        Server = New site.SiteServer(port, DataFile)
+        Dim settings As prinoRex.My.MySettings = prinoRex.My.MySettings.Default
+        settings.ZalnedexIR = "http://127.0.0.1:" & port & "/"
+        settings.難易度表 = settings.ZalnedexIR & "table.html"
+        settings.高難易度表 = settings.ZalnedexIR & "table2.html"
+    End Sub
+
+    Public Function Data() As String
+        Return File.ReadAllText(DataFile)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Stop()
+        File.Delete(DataFile)
+    End Sub
+End Class
