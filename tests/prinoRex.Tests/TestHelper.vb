@@ -79,7 +79,7 @@ Module TestHelper
                                         Try
                                             answer(CType(f, T))
                                         Finally
-                                            If f.Visible Then f.Close()
+                                            If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.Close()
                                         End Try
                                         Exit For
                                     End If
@@ -127,12 +127,13 @@ Public Class SiteFixture
     Public ReadOnly Server As site.SiteServer
     Public ReadOnly DataFile As String = Path.GetTempFileName()
 
-    Public Sub New()
+    Public Sub New(Optional ByVal extraData As String = "")
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         l.Start()
         Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
         l.Stop()
         File.Copy(Path.Combine(AppDir, "site.dat"), DataFile, True)
+        File.AppendAllText(DataFile, extraData)
         Server = New site.SiteServer(port, DataFile)
         Dim settings As prinoRex.My.MySettings = prinoRex.My.MySettings.Default
         settings.ZalnedexIR = "http://127.0.0.1:" & port & "/"
