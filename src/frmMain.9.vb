@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Text
-
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

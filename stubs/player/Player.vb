@@ -4,7 +4,6 @@
 ' in Shift_JIS: nbmbmsid.cache (player id, tab, ranking-site bmsid) and nbmbmshdr.cache (BMS
 ' path, tab, header key ending in the player id); the player id is characters 8 to 15 of the
 ' first column of nbmbmsid.cache.
-Imports System.IO
 
 Module Player
     Sub Main(ByVal args() As String)

@@ -7,9 +7,6 @@
 '   POST action=delete / action=editcomment                  the session player's own score
 '   GET /table.html, /table2.html                            the song lists of table 1 and 2
 ' Start: mono site.exe PORT [DATAFILE]
-Imports System.IO
-Imports System.Net
-Imports System.Text
 
 Public Class SiteServer
     Private ReadOnly Sjis As Encoding = Encoding.GetEncoding(932)

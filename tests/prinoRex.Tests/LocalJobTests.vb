@@ -1,6 +1,3 @@
-Imports System.Drawing
-Imports System.IO
-
 Public Class LocalJobTests
 
     <Fact>

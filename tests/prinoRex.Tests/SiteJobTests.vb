@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class SiteJobTests
 
     Private Shared Function Login(ByVal id As String, ByVal password As String, Optional ByVal rivals As String() = Nothing, Optional ByVal answer As Action(Of Form) = Nothing) As frmMain

@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports System.Text
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
