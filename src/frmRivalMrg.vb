@@ -36,7 +36,7 @@ Public Class frmRivalMrg
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If Not Me.grdRival.CurrentRow Is Nothing Then
-            Me.grdRival.Rows.Remove(Me.grdRival.CurrentRow)
+            CType(Me.grdRival.CurrentRow.DataBoundItem, DataRowView).Delete()
         End If
     End Sub
 

@@ -6,11 +6,13 @@ Public Class LocalJobTests
         Dim f As frmMain = StartMain()
         Try
             AnswerNextDialog(Of frmRivalMrg)(Sub(m)
-                                 For Each id As String In New String() {"bob", "carol"}
+                                 For Each id As String In New String() {"bob", "carol", "ghost"}
                                      m.txtRivalID.Text = id
                                      m.btnAdd.PerformClick()
                                  Next
                                  m.grdRival.Rows(1).Cells("Active").Value = False
+                                 m.grdRival.CurrentCell = m.grdRival(0, 2)
+                                 m.btnDelete.PerformClick()
                                  m.btnOK.PerformClick()
                              End Sub)
             f.btnRivalMng.PerformClick()
@@ -18,6 +20,7 @@ Public Class LocalJobTests
             Assert.Contains("<RivalID>bob</RivalID>", xml)
             Assert.Contains("<RivalID>carol</RivalID>", xml)
             Assert.Contains("<Active>false</Active>", xml)
+            Assert.DoesNotContain("ghost", xml)
             Assert.Equal(1, f.pnlRival.Controls.Count)
             Assert.Equal("bob", f.pnlRival.Controls(0).Name.Substring("radioRival".Length))
 
