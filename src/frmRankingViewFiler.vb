@@ -23,14 +23,14 @@ Public Class frmRankingViewFiler
         m_FilterInfo.Clear.SetItem(ClearToNumber(cmbClear.Text), cmb2Clear.SelectedIndex)
         m_FilterInfo.Rank.SetItem(RankToNumber(cmbRank.Text), cmb2Rank.SelectedIndex)
 
-        If IsNumeric(txtPTS.Text) Then
+        If IsNumeric(txtPTS.Text) AndAlso Math.Abs(CDbl(txtPTS.Text)) <= Integer.MaxValue Then
             m_FilterInfo.PTS.SetItem(CInt(txtPTS.Text), cmb2PTS.SelectedIndex)
         Else
-            ' Non-numeric or empty text is stored as -1.
+            ' Non-numeric or empty text, or a number beyond Integer, is stored as -1.
             m_FilterInfo.PTS.SetItem(-1, cmb2PTS.SelectedIndex)
         End If
 
-        If IsNumeric(txtBP.Text) Then
+        If IsNumeric(txtBP.Text) AndAlso Math.Abs(CDbl(txtBP.Text)) <= Integer.MaxValue Then
             m_FilterInfo.BP.SetItem(CInt(txtBP.Text), cmb2BP.SelectedIndex)
         Else
             m_FilterInfo.BP.SetItem(-1, cmb2BP.SelectedIndex)
