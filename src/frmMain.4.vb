@@ -121,9 +121,15 @@ Partial Public Class frmMain
 
     Public Function KeyboardCallback(ByVal Code As Integer, ByVal wParam As Integer, ByRef lParam As Keyboard.KBDLLHOOKSTRUCT) As Integer
         If Code = 0 Then
+            ' 両キーが押された時に1回だけ切り替える(押し続け・キーを離した時は切り替えない)
             If (Keyboard.GetAsyncKeyState(VK_NUMPAD0) And &H8000) <> 0 And (Keyboard.GetAsyncKeyState(VK_NUMPAD_DECIMAL) And &H8000) <> 0 Then
-                m_HookMode = Not m_HookMode
-                Me.Text = "zalnedexIR memo Personal Edition [NumPad Hook=" & m_HookMode.ToString() & "]"
+                If Not m_HookKeysDown Then
+                    m_HookMode = Not m_HookMode
+                    Me.Text = "zalnedexIR memo Personal Edition [NumPad Hook=" & m_HookMode.ToString() & "]"
+                End If
+                m_HookKeysDown = True
+            Else
+                m_HookKeysDown = False
             End If
 
 
@@ -205,6 +211,7 @@ Partial Public Class frmMain
         If frmMng.IsOK Then
             Load_RivalData()
         End If
+        frmMng.Dispose()
 
     End Sub
 #End Region
@@ -237,13 +244,13 @@ Partial Public Class frmMain
 
             m_IsLogin = True
 
-            '*パスワード記録
+            '*パスワード記録(Windowsのユーザーごとに暗号化する)
             IniFileHandler.WritePrivateProfileString("zalnedexIRmemo PE", "PlayerID", txtPlayerID.Text, GetAppPath() + IniFileName)
-            IniFileHandler.WritePrivateProfileString("zalnedexIRmemo PE", "Password", txtPassword.Text, GetAppPath() + IniFileName)
+            IniFileHandler.WritePrivateProfileString("zalnedexIRmemo PE", "Password", Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(txtPassword.Text), Nothing, DataProtectionScope.CurrentUser)), GetAppPath() + IniFileName)
         Else
             MsgBox("Login Failed...")
         End If
-        lblState.Text = "Login OK"
+        lblState.Text = IIf(m_IsLogin, "Login OK", "Login Failed...")
     End Sub
 #End Region
 
@@ -425,6 +432,7 @@ Partial Public Class frmMain
         If FilterGUI.bResult And chkScoreView_Filter.Checked Then
             ScoreListFilter(dvMyScore, m_MyScoreFilter, True, "")
         End If
+        FilterGUI.Dispose()
     End Sub
 #End Region
 
@@ -465,6 +473,7 @@ Partial Public Class frmMain
         If FilterGUI.bResult And chkRankingView_Filter.Checked Then
             ScoreListFilter(dvRanking, m_RankingFilter, True, "")
         End If
+        FilterGUI.Dispose()
     End Sub
 #End Region
 
@@ -481,7 +490,7 @@ Partial Public Class frmMain
                     TargetCollapseNode.Collapse()
 
                     TargetCollapseNode.SelectedImageIndex = 0
-                    TargetCollapseNode.ImageIndex = 1
+                    TargetCollapseNode.ImageIndex = 0
                 Else
                     TargetCollapseNode.Expand()
 
@@ -526,6 +535,8 @@ Partial Public Class frmMain
             e.Graphics.FillRectangle(backBrush, 0, 0, 47, 47)
             e.Graphics.DrawImage(chkRankingView.Image, 0, 0, 47, 47)
             e.Graphics.DrawRectangle(borderPen, 0, 0, 47, 47)
+            backBrush.Dispose()
+            borderPen.Dispose()
         End If
     End Sub
 #End Region

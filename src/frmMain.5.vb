@@ -24,6 +24,7 @@ Partial Public Class frmMain
                                     Color.LightSkyBlue, _
                                     System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
         e.Graphics.FillRectangle(lingradModoGraph, rectRangkingGraph)
+        lingradModoGraph.Dispose()
 
         '個別ランキング情報が選択されていない場合はグラフとか表示できない
         If DataGrid1.CurrentRow Is Nothing Or DataGrid3.CurrentRow Is Nothing Then Exit Sub

@@ -157,11 +157,14 @@ Partial Public Class frmMain
             ' coordinates.
             e.Graphics.FillRectangle(redBrush, 3, 6, 6, 16)
             e.Graphics.FillRectangle(blueBrush, 15, 4, 6, 18)
+            redBrush.Dispose()
+            blueBrush.Dispose()
 
         Else
             e.Graphics.DrawRectangle(myPen, 3, 6, 6, 16)
             e.Graphics.DrawRectangle(myPen, 15, 4, 6, 18)
         End If
+        myPen.Dispose()
 
 
     End Sub
@@ -253,8 +256,11 @@ Partial Public Class frmMain
                 ' example ZalnedexIR & "?action=getbmsranking&bmsid=" & "123".
                 nazoirList = Me.NazoirToMemory(My.Settings.ZalnedexIR & Me.RankingUrl & rks2.No)
 
-                ' There is one file per song number under RankingScoreDir, replaced on every run.
-                Me.Save_BmsScore(Me.RankingScoreDir & rks2.No & ".dat", nazoirList)
+                ' There is one file per song number under RankingScoreDir, replaced on every run
+                ' that reads it.
+                If Not Me.m_NazoirFailed Then
+                    Me.Save_BmsScore(Me.RankingScoreDir & rks2.No & ".dat", nazoirList)
+                End If
 
 
                 ' listCount is still zero-based here, so with 4 songs the bar shows 0, 25, 50 and
@@ -310,6 +316,11 @@ Partial Public Class frmMain
                                                Me.GetAppPath & Me.IniFileName)
 
         Me.txtPassword.Text = buf.ToString
+        ' ログイン時に暗号化して記録している。復号できない値(以前の平文)はそのまま使う
+        Try
+            Me.txtPassword.Text = Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(buf.ToString), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+        End Try
 
         Me.m_IsLogin = False
 
@@ -637,8 +648,8 @@ Partial Public Class frmMain
         FileOpen(fn, FileName, OpenMode.Output)
 
         For Each ListData In ListDatas
-            Print(fn, ListData.No & ",")
-            Print(fn, ListData.Name & ",")
+            Print(fn, ListData.No & Chr(9))
+            Print(fn, ListData.Name & vbCrLf)
 
         Next
 
@@ -648,7 +659,8 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Each line needs at least 19 comma-separated fields, and a 20th and 21st add Scoreid and
     ''' Comment. LastPlay is parsed with the current culture, so a file must be read under the
-    ''' regional settings it was written with.
+    ''' regional settings it was written with. The Comment is the rest of the line, commas
+    ''' included.
     ''' </summary>
     Private Function Load_BmsScore(ByVal FileName As String) As ArrayList
 
@@ -688,7 +700,7 @@ Partial Public Class frmMain
 
             If rtn.Length > 19 Then
                 BmsScore.Scoreid = CLng(rtn(19))
-                BmsScore.Comment = CStr(rtn(20))
+                BmsScore.Comment = String.Join(",", rtn, 20, rtn.Length - 20)
             End If
 
             Load_BmsScore.Add(BmsScore)

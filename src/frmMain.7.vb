@@ -13,7 +13,7 @@ Partial Public Class frmMain
         ' Parses the ranking page line by line. A row starts at the mark cell, and each field sits
         ' at a fixed line offset after it, so a change in the page layout shifts every field read
         ' below. Any exception ends parsing and the rows read so far are returned; a failed
-        ' download gives an empty list.
+        ' download gives an empty list. Either failure sets m_NazoirFailed.
         Dim i As Integer
         Dim slip_data As String
         Dim strArray() As String
@@ -23,6 +23,7 @@ Partial Public Class frmMain
         Dim bms_score As BmsScore
 
         Dim bms_score_list As New ArrayList
+        m_NazoirFailed = False
         Try
             slip_data = HttpGet(strUrl, m_cc)
             strArray = slip_data.Split(ControlChars.Lf)
@@ -198,6 +199,7 @@ Partial Public Class frmMain
                 j += 1
             End While
         Catch ex As Exception
+            m_NazoirFailed = True
         End Try
         Return bms_score_list
     End Function
@@ -395,11 +397,15 @@ Partial Public Class frmMain
                 strFilename = MyScoreDir & .No & ".dat"
                 ' With update mode and a login, the site is always read and the local file
                 ' rewritten, even when nothing was parsed. Otherwise the local file wins, and the
-                ' site is read only when no file exists.
+                ' site is read only when no file exists. A failed read keeps and shows the file.
                 If UpdateMode And m_IsLogin Then
                     'Load from zalnedexIR
                     bms_score_set = NazoirToMemory(My.Settings.ZalnedexIR & MyRankingUrl & .No)
-                    Call Save_BmsScore(MyScoreDir & .No & ".dat", bms_score_set)
+                    If Not m_NazoirFailed Then
+                        Call Save_BmsScore(MyScoreDir & .No & ".dat", bms_score_set)
+                    ElseIf File.Exists(strFilename) Then
+                        bms_score_set = Load_BmsScore(strFilename)
+                    End If
                 Else
                     'load from local
                     If File.Exists(strFilename) Then
@@ -409,7 +415,7 @@ Partial Public Class frmMain
                             'Load from zalnedexIR
                             bms_score_set = NazoirToMemory(My.Settings.ZalnedexIR & MyRankingUrl & .No)
                             '読み込めたとき保存(ローカルりロードが速くなる場合と
-                            If bms_score_set.Count > 0 Then
+                            If bms_score_set.Count > 0 And Not m_NazoirFailed Then
                                 Save_BmsScore(MyScoreDir & .No & ".dat", bms_score_set)
                             End If
                         End If

@@ -37,14 +37,19 @@ Partial Public Class frmMain
         '必要に応じてスコアデータを更新する.
         If UpdateMode = True Then
             retScore = NazoirToMemory(ScoreUrl)
-            Save_BmsScore(ScoreFilePath, retScore)
+            ' 読み込めなかった時はキャッシュを残して使う.
+            If Not m_NazoirFailed Then
+                Save_BmsScore(ScoreFilePath, retScore)
+            ElseIf IO.File.Exists(ScoreFilePath) Then
+                retScore = Load_BmsScore(ScoreFilePath)
+            End If
         Else
             If IO.File.Exists(ScoreFilePath) = True Then
                 retScore = Load_BmsScore(ScoreFilePath)
             Else
                 ''NAZOIRに接続できなかった場合の保険.
                 retScore = NazoirToMemory(ScoreUrl)
-                If retScore.Count > 0 Then
+                If retScore.Count > 0 And Not m_NazoirFailed Then
                     Save_BmsScore(ScoreFilePath, retScore)
                 End If
             End If
@@ -66,8 +71,9 @@ Partial Public Class frmMain
         Dim tmpRival As VsRivalStatus
         Select Case DiffMode
             Case 0 'ユーザースコア
-                ' m_RivalSelectedIndex must be a valid index into Rivals.
-                Ret = Rivals(m_RivalSelectedIndex).Score(0)
+                ' m_RivalSelectedIndex must be a valid index into Rivals; with no rivals Ret stays
+                ' empty.
+                If Rivals.Count > 0 Then Ret = Rivals(m_RivalSelectedIndex).Score(0)
             Case 1 'RivalMax
                 For Each tmpRival In Rivals
                     If tmpRival.Score(0).PTS > Ret.PTS Then
@@ -119,8 +125,8 @@ Partial Public Class frmMain
                 Next
             Case 4 'TheBest
                 ' Takes index 0 as the best, so the order of the ranking list decides the result.
-                ' An empty list throws here, as in the other indexed cases.
-                Ret = retScore(0)
+                ' An empty list leaves Ret empty, as in the other indexed cases.
+                If retScore.Count > 0 Then Ret = retScore(0)
             Case 5 'Average
                 Dim count As Integer = 0
                 For Each tmpScore As BmsScore In retScore
@@ -155,7 +161,7 @@ Partial Public Class frmMain
                 End If
             Case 6 'TheWorst
                 ' Takes the last entry as the worst, by the same ordering rule as TheBest.
-                Ret = retScore(retScore.Count - 1)
+                If retScore.Count > 0 Then Ret = retScore(retScore.Count - 1)
             Case 7 'UpperRival
                 For I As Integer = 0 To retScore.Count - 1
                     If Me.txtPlayerID.Text = retScore(I).PlayerID Then
@@ -171,7 +177,7 @@ Partial Public Class frmMain
                 Next
                 ' Ret is still empty when the player is not in the list, and then the last entry
                 ' is used. A found entry with an empty ClearMark falls back the same way.
-                If Ret.ClearMark = "" Then Ret = retScore(retScore.Count - 1)
+                If Ret.ClearMark = "" And retScore.Count > 0 Then Ret = retScore(retScore.Count - 1)
             Case 8 'LowerRival
                 For I As Integer = 0 To retScore.Count - 1
                     If Me.txtPlayerID.Text = retScore(I).PlayerID Then
@@ -185,10 +191,10 @@ Partial Public Class frmMain
                         Exit For
                     End If
                 Next
-                If Ret.ClearMark = "" Then Ret = retScore(retScore.Count - 1)
+                If Ret.ClearMark = "" And retScore.Count > 0 Then Ret = retScore(retScore.Count - 1)
         End Select
 
-        '空を返すことは許されない.
+        '比較するスコアが無い時は空(ClearMarkが空)を返し、呼び出し側はその曲を表示しない.
         GetRivalScore = Ret
 
     End Function
@@ -223,7 +229,12 @@ Partial Public Class frmMain
             If m_IsLogin = True Or IsMyRanking = False Then
                 ''マイランキングモードはログイン時のみ更新する.
                 NazoirStatus = NazoirToMemory(ScoreUrl)
-                Save_BmsScore(ScoreFilePath, NazoirStatus)
+                ' 読み込めなかった時はキャッシュを残して表示する.
+                If Not m_NazoirFailed Then
+                    Save_BmsScore(ScoreFilePath, NazoirStatus)
+                ElseIf IO.File.Exists(ScoreFilePath) Then
+                    NazoirStatus = Load_BmsScore(ScoreFilePath)
+                End If
             ElseIf IO.File.Exists(ScoreFilePath) Then
                 NazoirStatus = Load_BmsScore(ScoreFilePath)
             End If
@@ -235,7 +246,7 @@ Partial Public Class frmMain
                 ''マイランキングモードはログイン時のみ更新する.
                 ''NAZOIRに接続できなかった場合の保険.
                 NazoirStatus = NazoirToMemory(ScoreUrl)
-                If NazoirStatus.Count > 0 Then Save_BmsScore(ScoreFilePath, NazoirStatus)
+                If NazoirStatus.Count > 0 And Not m_NazoirFailed Then Save_BmsScore(ScoreFilePath, NazoirStatus)
             End If
         End If
 
@@ -326,8 +337,8 @@ Partial Public Class frmMain
                 End If
             End If
 
-            ' 自己ランキングの順位を対応する行をアクティブに.
-            If my_rank >= 1 And my_rank <= 100 Then
+            ' 自己ランキングの順位を対応する行をアクティブに(行が無ければしない).
+            If my_rank >= 1 And my_rank <= 100 And my_rank <= DataGrid3.RowCount Then
                 ' The rank is 1-based and the grid row 0-based; the cell in column 3 becomes
                 ' current.
                 DataGrid3.CurrentCell = DataGrid3.Item(3, my_rank - 1)
@@ -367,9 +378,10 @@ Partial Public Class frmMain
         urlencoded = ""
 
         For Each inputName In vals.Keys
-            ' Pairs are joined without URL escaping, and each ends in "&", so the body has a
-            ' trailing "&". Hashtable has no fixed key order, so field order can vary.
-            urlencoded &= String.Format("{0}={1}&", inputName, vals(inputName))
+            ' Values are URL-escaped in the site's encoding (m_encoder), and each pair ends in "&",
+            ' so the body has a trailing "&". Hashtable has no fixed key order, so field order can
+            ' vary.
+            urlencoded &= String.Format("{0}={1}&", inputName, System.Web.HttpUtility.UrlEncode(CStr(vals(inputName)), m_encoder))
         Next
         Dim data As Byte() = System.Text.Encoding.ASCII.GetBytes(urlencoded)
 
@@ -564,7 +576,7 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
                 ' The grid is not reloaded here, so the row stays until the next ranking read.
-                Score_Delete(TargetScoreId, Me.m_cc)
+                If Not Score_Delete(TargetScoreId, Me.m_cc) Then MsgBox("Delete Failed...")
         End Select
 
     End Sub
@@ -587,7 +599,7 @@ Partial Public Class frmMain
         ' An edit to any cell in the row sends the Comment cell's value, after confirmation.
         If MsgBox("コメントを書き換えます。" & vbCrLf & "よろしいですか？", _
                     MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-            Score_Comment(TargetScoreId, Me.DataGrid3.CurrentRow.Cells("Comment").Value, Me.m_cc)
+            If Not Score_Comment(TargetScoreId, Me.DataGrid3.CurrentRow.Cells("Comment").Value, Me.m_cc) Then MsgBox("Comment Failed...")
         End If
 
     End Sub

@@ -207,6 +207,8 @@ Partial Public Class frmMain
 
     Protected m_cc As Net.CookieContainer
     Protected m_IsLogin As Boolean
+    ' 直前のNazoirToMemoryが読み込みに失敗したか(失敗した内容はキャッシュに保存しない)
+    Protected m_NazoirFailed As Boolean
     Protected m_RankingViewVisible As Boolean
 
     Protected m_encoder As System.Text.Encoding
@@ -244,5 +246,7 @@ Partial Public Class frmMain
     Protected Const VK_NUMPAD_DIVIDE As Integer = 111
 
     Protected m_HookMode As Boolean
+    ' NumPad0とDecimalが押されたままか(フックモード切替用)
+    Protected m_HookKeysDown As Boolean
 
 End Class

@@ -1,6 +1,7 @@
 ' Stand-in for the BMS-song ranking site (My.Settings.ZalnedexIR) and its two difficulty-table
 ' pages (My.Settings.難易度表, 高難易度表), on loopback. It keeps players, songs and scores in a
-' tab-separated data file (site.dat) and builds every page from that data, in Shift_JIS:
+' tab-separated data file (site.dat) and builds every page from that data, in Shift_JIS (form
+' posts are URL-decoded as Shift_JIS too):
 '   POST action=loginplayer / GET ?action=logoutplayer      session cookie
 '   GET ?action=getbmsranking&bmsid=N                        every player's best score of N
 '   GET ?action=getbmsranking&limitone=2&limitrhs=1&bmsid=N  the session player's scores of N
@@ -77,7 +78,7 @@ Public Class SiteServer
         If req.HttpMethod = "POST" Then
             For Each pair As String In New StreamReader(req.InputStream, Encoding.ASCII).ReadToEnd().Split("&"c)
                 Dim kv() As String = pair.Split(New Char() {"="c}, 2)
-                If kv.Length = 2 Then q(WebUtility.UrlDecode(kv(0))) = WebUtility.UrlDecode(kv(1))
+                If kv.Length = 2 Then q(Web.HttpUtility.UrlDecode(kv(0), Sjis)) = Web.HttpUtility.UrlDecode(kv(1), Sjis)
             Next
         End If
         Dim player As String = Nothing
@@ -171,7 +172,7 @@ Public Class SiteServer
             td.Add("</tr><tr>")
             Dim stars As Integer = CInt(s(S_STARS))
             td.Add("<td>" & If(stars > 0, "<span class=""S" & stars & """>" & New String("★"c, stars) & "</span>", "") & "</td>")
-            Dim comment As String = WebUtility.HtmlEncode(s(S_COMMENT))
+            Dim comment As String = s(S_COMMENT).Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
             If own IsNot Nothing Then
                 td.Add("<td>[<a href=""?action=commentform&scoreid=" & s(S_ID) & """>EDIT</a>] " & comment & "</td>")
             Else

@@ -231,7 +231,13 @@ Public Class LocalJobTests
             press(Keys.NumPad5)
             Assert.False(f.chkScoreView_Filter.Checked)
 
-            Call_(f, "m_HookMode", True)
+            ' NumPad0 + Decimal, held (one auto-repeat) and released, toggles once.
+            press(Keys.NumPad0)
+            press(Keys.Decimal)
+            press(Keys.Decimal)
+            f.KeyboardCallback(0, 257, New Keyboard.KBDLLHOOKSTRUCT With {.vkCode = Keys.Decimal})
+            f.KeyboardCallback(0, 257, New Keyboard.KBDLLHOOKSTRUCT With {.vkCode = Keys.NumPad0})
+            Assert.Contains("Hook=True", f.Text)
             press(Keys.NumPad5)
             Assert.True(f.chkScoreView_Filter.Checked)
             press(Keys.NumPad8)

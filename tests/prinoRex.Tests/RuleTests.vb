@@ -50,6 +50,10 @@ Public Class RuleTests
         Assert.Equal(a, back(0))
         b.Comment = ""
         Assert.Equal(b, back(1))
+
+        Dim list As New ArrayList From {New ListData With {.No = 101, .Name = "練習曲A"}, New ListData With {.No = 7, .Name = "x"}}
+        Call_(f, "Save_ListData", "bms_data/my_score/list.dat", list)
+        Assert.Equal(list, Call_(f, "Load_ListData", "bms_data/my_score/list.dat"))
         f.Dispose()
     End Sub
 

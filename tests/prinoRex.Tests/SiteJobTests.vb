@@ -23,7 +23,7 @@ Public Class SiteJobTests
             Assert.True(f.btnUpdate.Enabled)
             Assert.False(f.btnLogin.Enabled)
             Assert.Equal("alice", Ini("PlayerID"))
-            Assert.Equal("pw", Ini("Password"))
+            Assert.NotEqual("pw", Ini("Password"))
 
             Dim ownPage As String = prinoRex.My.MySettings.Default.ZalnedexIR & "?action=getbmsranking&limitone=2&limitrhs=1&bmsid=101"
             Assert.Contains("class=""copy""", Call_(f, "HttpGet", ownPage, Call_(f, "m_cc")))
@@ -31,6 +31,9 @@ Public Class SiteJobTests
             Assert.True(f.btnLogin.Enabled)
             Assert.False(f.btnUpdate.Enabled)
             Assert.DoesNotContain("class=""copy""", Call_(f, "HttpGet", ownPage, Call_(f, "m_cc")))
+            f.Close()
+            f = StartMain()
+            Assert.Equal("pw", f.txtPassword.Text)
             f.Close()
 
             For Each wrong As String() In {New String() {"alice", "bad"}, New String() {"", ""}}
@@ -88,6 +91,11 @@ Public Class SiteJobTests
             f.btnUpdate.PerformClick()
             Assert.Equal({"150000", "180000"}, Column(f.DataGrid1, "PTS"))
             Assert.Contains(",alice,150000,", File.ReadAllText("bms_data/my_score/101.dat"))
+            ' A failed read keeps and shows the cache.
+            site.Server.Stop()
+            f.btnUpdate.PerformClick()
+            Assert.Equal({"150000", "180000"}, Column(f.DataGrid1, "PTS"))
+            Assert.Contains(",alice,150000,", File.ReadAllText("bms_data/my_score/101.dat"))
             f.Close()
         End Using
     End Sub
@@ -95,7 +103,14 @@ Public Class SiteJobTests
     <Fact>
     Public Sub VsRivalRowsForEachComparisonAndSummary()
         Using site As New SiteFixture
-            Dim f As frmMain = Login("alice", "pw", {"bob:true", "carol:true"})
+            ' Without rivals there is nothing to compare with.
+            Dim f As frmMain = Login("alice", "pw")
+            SelectLevel(f, 0, 0)
+            f.radioViewMyView2.Checked = True
+            Assert.Empty(Column(f.DataGrid1, "PTS"))
+            f.Close()
+
+            f = Login("alice", "pw", {"bob:true", "carol:true"})
             SelectLevel(f, 0, 0)
             f.radioViewMyView2.Checked = True
             Application.DoEvents()
@@ -120,6 +135,13 @@ Public Class SiteJobTests
                 f.cmbRivalDiff.SelectedIndex = mode
                 Assert.Equal(expected(mode), Column(f.DataGrid1, "PTS"))
             Next
+            ' No ranking to compare with: the songs get no rows.
+            site.Server.Stop()
+            For Each file1 As String In Directory.GetFiles("bms_data/ranking_score")
+                File.Delete(file1)
+            Next
+            f.cmbRivalDiff.SelectedIndex = 7
+            Assert.Empty(Column(f.DataGrid1, "PTS"))
             f.Close()
         End Using
     End Sub
@@ -146,6 +168,13 @@ Public Class SiteJobTests
             Assert.Equal({"150000"}, Column(f.DataGrid3, "PTS"))
             f.btnRankingViewUpdate.PerformClick()
             Assert.Equal({"150000", "120000"}, Column(f.DataGrid3, "PTS"))
+
+            ' Logged out and without cache the own ranking is empty.
+            f.btnLogout.PerformClick()
+            File.Delete("bms_data/my_score/102.dat")
+            f.DataGrid1.CurrentCell = f.DataGrid1(3, 1)
+            Assert.Empty(Column(f.DataGrid3, "PTS"))
+            Assert.Equal("練習曲B - 自己ランキング", f.lblRankingViewMusicName.Text)
             f.Close()
         End Using
     End Sub
@@ -163,10 +192,15 @@ Public Class SiteJobTests
             Assert.Contains("score" & vbTab & "1" & vbTab, site.Data())
 
             f.DataGrid3.CurrentCell = f.DataGrid3(3, 0)
-            f.DataGrid3.CurrentRow.Cells("Comment").Value = "great run"
+            f.DataGrid3.CurrentRow.Cells("Comment").Value = "難しい, また"
             AnswerNextDialog(Of Form)(Sub(box) box.DialogResult = DialogResult.OK)
             Call_(f, "DataGrid3_CellEndEdit", f.DataGrid3, New DataGridViewCellEventArgs(22, 0))
-            Assert.Contains("2026-12-01 20:15:00" & vbTab & "great run", site.Data())
+            Assert.Contains("2026-12-01 20:15:00" & vbTab & "難しい, また", site.Data())
+            ' Read again from the site, then from the cache.
+            f.btnRankingViewUpdate.PerformClick()
+            f.DataGrid1.CurrentCell = f.DataGrid1(3, 1)
+            f.DataGrid1.CurrentCell = f.DataGrid1(3, 0)
+            Assert.Equal({"難しい, また"}, Column(f.DataGrid3, "Comment"))
             f.Close()
         End Using
     End Sub
