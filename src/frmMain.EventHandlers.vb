@@ -32,16 +32,16 @@ Partial Public Class frmMain
 
 #End Region
 
-#Region "Form Load時の処理 - Form1_Load"
+#Region "Form Load時の処理 - frmMain_Load"
     '**************************************************
-    '* Operation：Form1_Load
+    '* Operation：frmMain_Load
     '*--------------------------------------------------
     '* Target：Form Event
     '*--------------------------------------------------
     '* Summary：Form Load時の処理
     '**************************************************
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim h As Integer
         Dim row As Integer
 
@@ -187,7 +187,7 @@ Partial Public Class frmMain
 
         KeyboardCallback = Keyboard.CallNextHookEx(Keyboard.KeyboardHandle, Code, wParam, lParam)
     End Function
-    Private Sub Form1_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Move
+    Private Sub frmMain_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Move
         chkRankingView.Refresh()
     End Sub
 
@@ -254,15 +254,15 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
-#Region " ノード選択イベント - TreeBmsGroupList_AfterSelect_2 "
+#Region " ノード選択イベント - TreeBmsGroupList_AfterSelect "
     '**************************************************
-    '* Operation：TreeBmsGroupList_AfterSelect_2
+    '* Operation：TreeBmsGroupList_AfterSelect
     '*--------------------------------------------------
     '* Target：TreeBmsGroupList AfterSelectイベント
     '*--------------------------------------------------
     '* Summary：選択時の処理
     '**************************************************
-    Private Sub TreeBmsGroupList_AfterSelect_2(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeBmsGroupList.AfterSelect
+    Private Sub TreeBmsGroupList_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeBmsGroupList.AfterSelect
 
         If Not (TreeBmsGroupList.SelectedNode.Parent Is Nothing) Then
             ScoreViewDraw(mnuAlwaysMyRankingUpdate.Checked)
@@ -414,15 +414,15 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
-#Region " スコアビューカスタムフィルター表示 - btnScoreView_Filter_Custom_CheckedChanged"
+#Region " スコアビューカスタムフィルター表示 - btnScoreView_Filter_Custom_Click"
     '**************************************************
-    '* Operation：btnScoreView_Filter_Custom_CheckedChanged
+    '* Operation：btnScoreView_Filter_Custom_Click
     '*--------------------------------------------------
     '* Target：btnScoreView_Filter_Custom
     '*--------------------------------------------------
     '* Summary：スコアビューカスタムフィルター表示
     '**************************************************
-    Private Sub btnScoreView_Filter_Custom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScoreView_Filter_Custom.Click
+    Private Sub btnScoreView_Filter_Custom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScoreView_Filter_Custom.Click
         Dim FilterGUI As frmRankingViewFiler
 
         FilterGUI = New frmRankingViewFiler
@@ -455,15 +455,15 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
-#Region " ランキングビューカスタムフィルター表示 - btnRankingView_Filter_Custom_CheckedChanged"
+#Region " ランキングビューカスタムフィルター表示 - btnRankingView_Filter_Custom_Click"
     '**************************************************
-    '* Operation：btnRankingView_Filter_Custom_CheckedChanged
+    '* Operation：btnRankingView_Filter_Custom_Click
     '*--------------------------------------------------
     '* Target：btnRankingView_Filter_Custom
     '*--------------------------------------------------
     '* Summary：ランキングビューカスタムフィルター表示
     '**************************************************
-    Private Sub btnRankingView_Filter_Custom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRankingView_Filter_Custom.Click
+    Private Sub btnRankingView_Filter_Custom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRankingView_Filter_Custom.Click
         Dim FilterGUI As frmRankingViewFiler
 
         FilterGUI = New frmRankingViewFiler

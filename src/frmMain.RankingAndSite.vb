@@ -456,18 +456,18 @@ Partial Public Class frmMain
     ''' exist in both grids.
     ''' </summary>
     Private Sub DataGrid_ColumnEnable(ByVal ColumnIndex As Integer, ByVal ColumnWidth As Integer)
-        Dim menuitems As ToolStripMenuItem = CType(ContextMenuStrip1.Items(ColumnIndex), ToolStripMenuItem)
-        menuitems.Checked = CBool(IIf(ColumnWidth > 0, True, False))
+        Dim menuItem As ToolStripMenuItem = CType(ContextMenuStrip1.Items(ColumnIndex), ToolStripMenuItem)
+        menuItem.Checked = CBool(IIf(ColumnWidth > 0, True, False))
         ' A width of 0 or less hides the column in both grids; the width is still saved, so a
         ' hidden column is stored as that width.
         If ColumnWidth > 0 Then
-            Me.DataGrid1.Columns(menuitems.Text).Visible = True
-            Me.DataGrid3.Columns(menuitems.Text).Visible = True
-            Me.DataGrid1.Columns(menuitems.Text).Width = ColumnWidth
-            Me.DataGrid3.Columns(menuitems.Text).Width = ColumnWidth
+            Me.DataGrid1.Columns(menuItem.Text).Visible = True
+            Me.DataGrid3.Columns(menuItem.Text).Visible = True
+            Me.DataGrid1.Columns(menuItem.Text).Width = ColumnWidth
+            Me.DataGrid3.Columns(menuItem.Text).Width = ColumnWidth
         Else
-            Me.DataGrid1.Columns(menuitems.Text).Visible = False
-            Me.DataGrid3.Columns(menuitems.Text).Visible = False
+            Me.DataGrid1.Columns(menuItem.Text).Visible = False
+            Me.DataGrid3.Columns(menuItem.Text).Visible = False
         End If
         WritePrivateProfileString("zalnedexIRmemo PE", "ScoreGrid_" & ColumnIndex, ColumnWidth, GetAppPath() & IniFileName)
     End Sub

@@ -15,7 +15,7 @@ Partial Public Class frmMain
         ' below. Any exception ends parsing and the rows read so far are returned; a failed
         ' download gives an empty list. Either failure sets m_NazoirFailed.
         Dim i As Integer
-        Dim slip_data As String
+        Dim page_data As String
         Dim strArray() As String
         Dim j As Integer
         Dim pSC As Integer
@@ -25,8 +25,8 @@ Partial Public Class frmMain
         Dim bms_score_list As New ArrayList
         m_NazoirFailed = False
         Try
-            slip_data = HttpGet(strUrl, m_cc)
-            strArray = slip_data.Split(ControlChars.Lf)
+            page_data = HttpGet(strUrl, m_cc)
+            strArray = page_data.Split(ControlChars.Lf)
             j = 0
             i = 0
             While j < strArray.Length

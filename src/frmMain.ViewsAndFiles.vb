@@ -15,15 +15,15 @@ Partial Public Class frmMain
 
 #Region "Ranking TabPage Event"
 
-    Private Sub radioViewRivalGraph1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioViewRivalGraph_EXPTS.CheckedChanged
+    Private Sub radioViewRivalGraph_EXPTS_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioViewRivalGraph_EXPTS.CheckedChanged
         Me.pctRankingGraph.Refresh()
     End Sub
 
-    Private Sub radioViewRivalGraph2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioViewRivalGraph_Analyze.CheckedChanged
+    Private Sub radioViewRivalGraph_Analyze_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioViewRivalGraph_Analyze.CheckedChanged
         Me.pctRankingGraph.Refresh()
     End Sub
 
-    Private Sub radioViewRivalGraph3_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioViewRivalGraph_Plot.CheckedChanged
+    Private Sub radioViewRivalGraph_Plot_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioViewRivalGraph_Plot.CheckedChanged
         Me.pctRankingGraph.Refresh()
     End Sub
 
@@ -192,7 +192,7 @@ Partial Public Class frmMain
         Me.RankingViewDraw(False)
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Me.pctRankingGraph.Refresh()
     End Sub
 
@@ -232,7 +232,7 @@ Partial Public Class frmMain
         groupList = Load_ListData(Me.GroupDirHead & Me.m_GroupList(0).No & "\\" & Me.ListFileName)
 
 
-        For Each rks1 As ListData In groupList
+        For Each levelData As ListData In groupList
 
             Dim difficultList As New ArrayList
 
@@ -241,25 +241,25 @@ Partial Public Class frmMain
             Me.lblState.Refresh()
 
 
-            GroupDat = GroupDirHead & Me.m_GroupList(0).No & "\\" & rks1.No & ".dat"
+            GroupDat = GroupDirHead & Me.m_GroupList(0).No & "\\" & levelData.No & ".dat"
 
             difficultList = Load_ListData(GroupDat)
 
             listCount = 0
-            For Each rks2 As ListData In difficultList
+            For Each songData As ListData In difficultList
                 Dim nazoirList As New ArrayList
 
-                Me.lblStateInfo.Text = rks2.Name
+                Me.lblStateInfo.Text = songData.Name
                 Me.lblStateInfo.Refresh()
 
                 ' The URL is the ZalnedexIR setting, then RankingUrl, then the song number, for
                 ' example ZalnedexIR & "?action=getbmsranking&bmsid=" & "123".
-                nazoirList = Me.NazoirToMemory(My.Settings.ZalnedexIR & Me.RankingUrl & rks2.No)
+                nazoirList = Me.NazoirToMemory(My.Settings.ZalnedexIR & Me.RankingUrl & songData.No)
 
                 ' There is one file per song number under RankingScoreDir, replaced on every run
                 ' that reads it.
                 If Not Me.m_NazoirFailed Then
-                    Me.Save_BmsScore(Me.RankingScoreDir & rks2.No & ".dat", nazoirList)
+                    Me.Save_BmsScore(Me.RankingScoreDir & songData.No & ".dat", nazoirList)
                 End If
 
 
@@ -402,17 +402,17 @@ Partial Public Class frmMain
 
         Dim GroupList As ArrayList
 
-        For Each rks1 As ListData In Me.m_GroupList
+        For Each groupData As ListData In Me.m_GroupList
 
             GroupList = New ArrayList
 
             ' Nodes(groupIndex) assumes the tree is empty when this runs, since existing nodes
             ' would shift every index used below.
-            Me.TreeBmsGroupList.Nodes.Add(rks1.Name)
+            Me.TreeBmsGroupList.Nodes.Add(groupData.Name)
             Me.TreeBmsGroupList.Nodes(groupIndex).ImageIndex = 0
             Me.TreeBmsGroupList.Nodes(groupIndex).SelectedImageIndex = 1
 
-            GroupList = Load_ListData(Me.GroupDirHead & rks1.No & "\\" & Me.ListFileName)
+            GroupList = Load_ListData(Me.GroupDirHead & groupData.No & "\\" & Me.ListFileName)
 
             ' Child 0 of each group is always "*All". Difficulty nodes therefore sit at
             ' difficultIndex + 1, and each Tag holds the path of its .dat file.
@@ -424,10 +424,10 @@ Partial Public Class frmMain
             '-- 難易度レベル追加
             difficultIndex = 0
 
-            For Each rks2 As ListData In GroupList
+            For Each levelData As ListData In GroupList
 
-                Me.TreeBmsGroupList.Nodes(groupIndex).Nodes.Add(rks2.Name)
-                Me.TreeBmsGroupList.Nodes(groupIndex).Nodes(difficultIndex + 1).Tag = Me.GroupDirHead & rks1.No & "\\" & rks2.No & ".dat"
+                Me.TreeBmsGroupList.Nodes(groupIndex).Nodes.Add(levelData.Name)
+                Me.TreeBmsGroupList.Nodes(groupIndex).Nodes(difficultIndex + 1).Tag = Me.GroupDirHead & groupData.No & "\\" & levelData.No & ".dat"
                 Me.TreeBmsGroupList.Nodes(groupIndex).Nodes(difficultIndex + 1).ImageIndex = 2
                 Me.TreeBmsGroupList.Nodes(groupIndex).Nodes(difficultIndex + 1).SelectedImageIndex = 2
 
@@ -515,14 +515,14 @@ Partial Public Class frmMain
 
         Dim reader As New StreamReader(FileName, Encoding.GetEncoding(932))
 
-        Dim ListDatas As ListData
+        Dim ListData As ListData
         Do While reader.Peek <> -1
 
             rtn = reader.ReadLine.Split(Chr(9))
-            ListDatas.No = rtn(0)
-            ListDatas.Name = rtn(1)
+            ListData.No = rtn(0)
+            ListData.Name = rtn(1)
 
-            Load_ListData.Add(ListDatas)
+            Load_ListData.Add(ListData)
         Loop
 
         reader.Close()
@@ -598,7 +598,7 @@ Partial Public Class frmMain
                             End With
 
                             .radioSelect = radioSelect
-                            AddHandler .radioSelect.CheckedChanged, AddressOf radioRaivals_CheckChenged_Delegate
+                            AddHandler .radioSelect.CheckedChanged, AddressOf radioRival_CheckedChanged
 
                             Me.m_VsRivalStatus.Add(vsstatus)
                         End If
@@ -628,7 +628,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Public Sub radioRaivals_CheckChenged_Delegate(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub radioRival_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' This also fires for the button being unchecked, and only the newly checked one updates
         ' the selection.
         If sender.Checked = True Then
