@@ -92,7 +92,7 @@ Partial Public Class frmMain
         Keyboard.HookKeyboard(AddressOf KeyboardCallback)
         m_HookMode = False
 
-        Me.Text = "zalnedexIR memo Personal Edition [NumPad Hook=" & m_HookMode.ToString() & "]"
+        Me.Text = MyWindowTitle & " [NumPad Hook=" & m_HookMode.ToString() & "]"
     End Sub
 #End Region
 
@@ -125,7 +125,7 @@ Partial Public Class frmMain
             If (Keyboard.GetAsyncKeyState(VK_NUMPAD0) And &H8000) <> 0 And (Keyboard.GetAsyncKeyState(VK_NUMPAD_DECIMAL) And &H8000) <> 0 Then
                 If Not m_HookKeysDown Then
                     m_HookMode = Not m_HookMode
-                    Me.Text = "zalnedexIR memo Personal Edition [NumPad Hook=" & m_HookMode.ToString() & "]"
+                    Me.Text = MyWindowTitle & " [NumPad Hook=" & m_HookMode.ToString() & "]"
                 End If
                 m_HookKeysDown = True
             Else
@@ -149,16 +149,16 @@ Partial Public Class frmMain
                                 End If
                                 DataGrid1.CurrentCell = DataGrid1((3), DataGrid1.CurrentCell.RowIndex - 1)
                             End If
-                        Case 104
+                        Case VK_NUMPAD8
                             If DataGrid1.CurrentCell Is Nothing Then
                                 Exit Select
                             End If
                             If Not DataGrid1.CurrentCell Is Nothing And DataGrid1.CurrentCell.RowIndex < DataGrid1.Rows.Count - 1 Then
                                 DataGrid1.CurrentCell = DataGrid1((3), DataGrid1.CurrentCell.RowIndex + 1)
                             End If
-                        Case 102
+                        Case VK_NUMPAD6
                             RankingViewDraw(True)
-                        Case 106
+                        Case VK_NUMPAD_MULTIPLY
                             If DataGrid3.CurrentCell Is Nothing Then
                                 Exit Select
                             End If
@@ -168,16 +168,16 @@ Partial Public Class frmMain
                                 End If
                                 DataGrid3.CurrentCell = DataGrid3((3), DataGrid3.CurrentCell.RowIndex - 1)
                             End If
-                        Case 105
+                        Case VK_NUMPAD9
                             If DataGrid3.CurrentCell Is Nothing Then
                                 Exit Select
                             End If
                             If Not DataGrid3.CurrentCell Is Nothing And DataGrid3.CurrentCell.RowIndex < DataGrid3.Rows.Count - 1 Then
                                 DataGrid3.CurrentCell = DataGrid3((3), DataGrid3.CurrentCell.RowIndex + 1)
                             End If
-                        Case 109
+                        Case VK_NUMPAD_SUBTRACT
                             chkRankingView.Checked = Not chkRankingView.Checked
-                        Case 107
+                        Case VK_NUMPAD_ADD
                             chkRankingGraph.Checked = Not chkRankingGraph.Checked
                     End Select
                 End If

@@ -457,7 +457,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub DataGrid_ColumnEnable(ByVal ColumnIndex As Integer, ByVal ColumnWidth As Integer)
         Dim menuItem As ToolStripMenuItem = CType(ContextMenuStrip1.Items(ColumnIndex), ToolStripMenuItem)
-        menuItem.Checked = CBool(IIf(ColumnWidth > 0, True, False))
+        menuItem.Checked = ColumnWidth > 0
         ' A width of 0 or less hides the column in both grids; the width is still saved, so a
         ' hidden column is stored as that width.
         If ColumnWidth > 0 Then
@@ -502,8 +502,8 @@ Partial Public Class frmMain
     Private Function Score_Delete(ByVal scoreid As String, ByVal cc As CookieContainer) As Boolean
         Dim query As Hashtable = New Hashtable()
         query("action") = "delete"
-        query("scoreid") = scoreid.ToString
-        query("confirm") = CStr(1)
+        query("scoreid") = scoreid
+        query("confirm") = "1"
         Dim url As String = My.Settings.ZalnedexIR
         Dim resContent As String()
         Try
@@ -525,14 +525,14 @@ Partial Public Class frmMain
     Private Function Score_Comment(ByVal scoreid As String, ByVal comment As String, ByVal cc As CookieContainer) As Boolean
         Dim query As Hashtable = New Hashtable()
         query("action") = "editcomment"
-        query("scoreid") = scoreid.ToString
+        query("scoreid") = scoreid
         query("comment") = comment
         Dim url As String = My.Settings.ZalnedexIR
         Dim resContent As String()
         Try
 
             ' The Referer names the comment form for this score id.
-            resContent = HttpPost(url, query, cc, url & "?action=commentform&scoreid=" & scoreid.ToString).Split(vbLf)
+            resContent = HttpPost(url, query, cc, url & "?action=commentform&scoreid=" & scoreid).Split(vbLf)
             For I As Integer = 0 To resContent.Length - 1
                 Dim J As Integer = resContent(I).IndexOf("<")
                 If J <> -1 Then resContent(I) = New String(resContent(I).ToCharArray(J, resContent(I).Length - J))
@@ -548,7 +548,6 @@ Partial Public Class frmMain
 
 
     Private Sub mnuSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetting.Click
-        Dim frmSetting As New frmSetting
         My.Forms.frmSetting.ShowDialog()
     End Sub
 

@@ -191,7 +191,7 @@ Partial Public Class frmMain
 
                     bms_score.BP = bms_score.PO + bms_score.BA
                     ' EX score is twice JG plus GR, so JG 500 and GR 120 give 1120.
-                    bms_score.EXPTS = CInt(bms_score.JG) * 2 + CInt(bms_score.GR)
+                    bms_score.EXPTS = bms_score.JG * 2 + bms_score.GR
 
                     bms_score_list.Add(bms_score)
                     i += 1
@@ -211,7 +211,6 @@ Partial Public Class frmMain
         ' next "</script>". Each song is five consecutive lines: level, name, ID, date and author.
         ' Returns the number of songs parsed, even if saving failed.
         Dim i As Integer
-        Dim slip_data As String
         Dim strArray() As String
         Dim j As Integer
         Dim pSC As Integer
@@ -223,9 +222,8 @@ Partial Public Class frmMain
 
         Try
             '譜面マスターサーバーから曲一覧取得
-            Dim listUrl As String = url
             Dim get_data As String
-            get_data = HttpGet(listUrl, m_cc)
+            get_data = HttpGet(url, m_cc)
             strArray = get_data.Split(ControlChars.Lf)
             j = 0
             is_list_data = False
@@ -346,7 +344,6 @@ Partial Public Class frmMain
             End While
 
             '一覧保存
-            Dim FileName As String = NewListFileName
             Dim f As Integer
             Dim list As ListData
             f = FreeFile()
@@ -506,12 +503,12 @@ Partial Public Class frmMain
                     dr("PTS") = save_bms_score.PTS
                     dr("JPTS") = save_bms_score.JPTS
                     dr("EXPTS") = save_bms_score.EXPTS
-                    dr("Combo") = CInt(save_bms_score.Combo)
-                    dr("JG") = CInt(save_bms_score.JG)
-                    dr("GR") = CInt(save_bms_score.GR)
-                    dr("GO") = CInt(save_bms_score.GO)
-                    dr("BA") = CInt(save_bms_score.BA)
-                    dr("PO") = CInt(save_bms_score.PO)
+                    dr("Combo") = save_bms_score.Combo
+                    dr("JG") = save_bms_score.JG
+                    dr("GR") = save_bms_score.GR
+                    dr("GO") = save_bms_score.GO
+                    dr("BA") = save_bms_score.BA
+                    dr("PO") = save_bms_score.PO
                     dr("BP") = save_bms_score.BP
                     dr("O1") = save_bms_score.O1
                     dr("O2") = save_bms_score.O2
@@ -644,30 +641,29 @@ NextList:
         ' Starts from the given expression and appends each active condition with AND. With
         ' bFilter off only that expression applies, and an empty one removes the filter.
         Dim strFilterMode As String = strFilter
-        Dim fi2 As FilterInfo = fi
 
         If bFilter Then
-            If fi2.Clear.comp <> FilterInfo.FilterStatus.None Then
+            If fi.Clear.comp <> FilterInfo.FilterStatus.None Then
                 If strFilterMode <> "" Then strFilterMode += " AND "
                 ' Clear and rank filter on the numeric columns, so conditions compare by order
                 ' rather than by text.
-                strFilterMode += fi2.Clear.GetFilterString("ClearNum")
+                strFilterMode += fi.Clear.GetFilterString("ClearNum")
             End If
-            If fi2.Rank.comp <> FilterInfo.FilterStatus.None Then
+            If fi.Rank.comp <> FilterInfo.FilterStatus.None Then
                 If strFilterMode <> "" Then strFilterMode += " AND "
-                strFilterMode += fi2.Rank.GetFilterString("RankNum")
+                strFilterMode += fi.Rank.GetFilterString("RankNum")
             End If
-            If fi2.PTS.comp <> FilterInfo.FilterStatus.None Then
+            If fi.PTS.comp <> FilterInfo.FilterStatus.None Then
                 If strFilterMode <> "" Then strFilterMode += " AND "
-                strFilterMode += fi2.PTS.GetFilterString("PTS")
+                strFilterMode += fi.PTS.GetFilterString("PTS")
             End If
-            If fi2.BP.comp <> FilterInfo.FilterStatus.None Then
+            If fi.BP.comp <> FilterInfo.FilterStatus.None Then
                 If strFilterMode <> "" Then strFilterMode += " AND "
-                strFilterMode += fi2.BP.GetFilterString("BP")
+                strFilterMode += fi.BP.GetFilterString("BP")
             End If
-            If fi2.DateFilter.comp <> FilterInfo.FilterStatus.None Then
+            If fi.DateFilter.comp <> FilterInfo.FilterStatus.None Then
                 If strFilterMode <> "" Then strFilterMode += " AND "
-                strFilterMode += fi2.DateFilter.GetFilterString("Date")
+                strFilterMode += fi.DateFilter.GetFilterString("Date")
             End If
         End If
         dvDst.RowFilter = strFilterMode

@@ -4,15 +4,6 @@ Imports System.IO
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-#Region "Constant Declarations"
-
-
-#End Region
-
-#Region "Constant Declarations"
-
-#End Region
-
 #Region "Ranking TabPage Event"
 
     Private Sub radioViewRivalGraph_EXPTS_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioViewRivalGraph_EXPTS.CheckedChanged
@@ -290,8 +281,6 @@ Partial Public Class frmMain
 
     Private Sub Initialize()
 
-        Dim ms As Double = 187169
-
         Dim i As Integer
 
         Dim buf As New StringBuilder(1024)     'API 取得受け取り用のバッファ
@@ -488,14 +477,14 @@ Partial Public Class frmMain
 
             Call IniFileHandler.WritePrivateProfileString("zalnedexIRmemo PE", _
                                                           "RankingViewVisible", _
-                                                          CStr(1), _
+                                                          "1", _
                                                           Me.GetAppPath & Me.IniFileName)
         Else
             Me.pnlScoreView.Dock = DockStyle.Fill
 
             Call IniFileHandler.WritePrivateProfileString("zalnedexIRmemo PE", _
                                                           "RankingViewVisible", _
-                                                          CStr(0), _
+                                                          "0", _
                                                           Me.GetAppPath & Me.IniFileName)
         End If
     End Sub
@@ -679,23 +668,23 @@ Partial Public Class frmMain
             rtn = reader.ReadLine.Split(","c)
 
             BmsScore.Ranking = CInt(rtn(0))
-            BmsScore.ClearMark = CStr(rtn(1))
-            BmsScore.PlayerID = CStr(rtn(2))
+            BmsScore.ClearMark = rtn(1)
+            BmsScore.PlayerID = rtn(2)
             BmsScore.PTS = CInt(rtn(3))
             BmsScore.JPTS = CInt(rtn(4))
             BmsScore.EXPTS = CInt(rtn(5))
             BmsScore.Combo = CInt(rtn(6))
-            BmsScore.Rank = CStr(rtn(7))
+            BmsScore.Rank = rtn(7)
             BmsScore.JG = CInt(rtn(8))
             BmsScore.GR = CInt(rtn(9))
             BmsScore.GO = CInt(rtn(10))
             BmsScore.BA = CInt(rtn(11))
             BmsScore.PO = CInt(rtn(12))
             BmsScore.BP = CInt(rtn(13))
-            BmsScore.O1 = CStr(rtn(14))
-            BmsScore.O2 = CStr(rtn(15))
-            BmsScore.O3 = CStr(rtn(16))
-            BmsScore.O4 = CStr(rtn(17))
+            BmsScore.O1 = rtn(14)
+            BmsScore.O2 = rtn(15)
+            BmsScore.O3 = rtn(16)
+            BmsScore.O4 = rtn(17)
             BmsScore.LastPlay = CDate(rtn(18))
 
             If rtn.Length > 19 Then
@@ -723,26 +712,26 @@ Partial Public Class frmMain
 
         For Each BmsScore In BmsScores
             Print(fn, CStr(BmsScore.Ranking) & ",")
-            Print(fn, CStr(BmsScore.ClearMark) & ",")
-            Print(fn, CStr(BmsScore.PlayerID) & ",")
+            Print(fn, BmsScore.ClearMark & ",")
+            Print(fn, BmsScore.PlayerID & ",")
             Print(fn, CStr(BmsScore.PTS) & ",")
             Print(fn, CStr(BmsScore.JPTS) & ",")
             Print(fn, CStr(BmsScore.EXPTS) & ",")
             Print(fn, CStr(BmsScore.Combo) & ",")
-            Print(fn, CStr(BmsScore.Rank) & ",")
+            Print(fn, BmsScore.Rank & ",")
             Print(fn, CStr(BmsScore.JG) & ",")
             Print(fn, CStr(BmsScore.GR) & ",")
             Print(fn, CStr(BmsScore.GO) & ",")
             Print(fn, CStr(BmsScore.BA) & ",")
             Print(fn, CStr(BmsScore.PO) & ",")
             Print(fn, CStr(BmsScore.BP) & ",")
-            Print(fn, CStr(BmsScore.O1) & ",")
-            Print(fn, CStr(BmsScore.O2) & ",")
-            Print(fn, CStr(BmsScore.O3) & ",")
-            Print(fn, CStr(BmsScore.O4) & ",")
+            Print(fn, BmsScore.O1 & ",")
+            Print(fn, BmsScore.O2 & ",")
+            Print(fn, BmsScore.O3 & ",")
+            Print(fn, BmsScore.O4 & ",")
             Print(fn, CStr(BmsScore.LastPlay) & ",")
             Print(fn, CStr(BmsScore.Scoreid) & ",")
-            Print(fn, CStr(BmsScore.Comment) & vbNewLine)
+            Print(fn, BmsScore.Comment & vbNewLine)
         Next
 
         FileClose(fn)
