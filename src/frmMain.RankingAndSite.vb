@@ -300,8 +300,8 @@ Partial Public Class frmMain
     End Function
 
     Private Sub RankingViewDraw(ByVal UpdateMode As Boolean)
-        Dim IsUploadMyScore As Boolean
-        Dim IsUploadIDRank As Boolean
+        Dim IsUpdateMyRanking As Boolean
+        Dim IsUpdateIDRanking As Boolean
         Dim my_rank As Integer
         Dim zalnedexIDNo As Integer
         my_rank = 0
@@ -309,11 +309,11 @@ Partial Public Class frmMain
         ' An explicit update refreshes both rankings; otherwise each follows its own "always
         ' update" menu check.
         If UpdateMode = True Then
-            IsUploadMyScore = True
-            IsUploadIDRank = True
+            IsUpdateMyRanking = True
+            IsUpdateIDRanking = True
         Else
-            IsUploadMyScore = Me.mnuAlwaysMyRankingUpdate.Checked
-            IsUploadIDRank = Me.mnuAlwaysRankingUpdate.Checked
+            IsUpdateMyRanking = Me.mnuAlwaysMyRankingUpdate.Checked
+            IsUpdateIDRanking = Me.mnuAlwaysRankingUpdate.Checked
         End If
 
 
@@ -325,13 +325,13 @@ Partial Public Class frmMain
             If radioViewRivalView1.Checked = True Then
                 ' RankingView only adds rows, so the table is cleared first.
                 DataTable3.Clear()
-                my_rank = RankingView(zalnedexIDNo, DataTable3, IsUploadIDRank, False)
+                my_rank = RankingView(zalnedexIDNo, DataTable3, IsUpdateIDRanking, False)
                 If DataGrid1.CurrentRow IsNot Nothing Then
                     lblRankingViewMusicName.Text = DataGrid1.CurrentRow.Cells("Name").Value & " - ID別トップランキング中 " & my_rank & "位"
                 End If
             Else
                 DataTable3.Clear()
-                my_rank = RankingView(zalnedexIDNo, DataTable3, IsUploadMyScore, True)
+                my_rank = RankingView(zalnedexIDNo, DataTable3, IsUpdateMyRanking, True)
                 If DataGrid1.CurrentRow IsNot Nothing Then
                     lblRankingViewMusicName.Text = DataGrid1.CurrentRow.Cells("Name").Value & " - 自己ランキング"
                 End If

@@ -374,7 +374,7 @@ Partial Public Class frmMain
         Dim bms_score_set As ArrayList
         Dim list As ListData
         Dim i As Integer = 0
-        Dim bms_score_list As New ArrayList
+        Dim song_list As New ArrayList
         Dim save_bms_score As BmsScore
         Dim empty_score As BmsScore
         Dim bms_score As BmsScore
@@ -383,8 +383,8 @@ Partial Public Class frmMain
         Dim rival_mark_score As BmsScore
         Dim rival_status As VsRivalStatus
 
-        bms_score_list = Load_ListData(FileName)
-        For Each list In bms_score_list
+        song_list = Load_ListData(FileName)
+        For Each list In song_list
             bms_score_set = Nothing
             ' スコアの無い曲に前の曲の値が残らないように
             save_bms_score = Nothing
@@ -522,7 +522,7 @@ Partial Public Class frmMain
 NextList:
             ' i is counted before the increment, so this is the share of songs finished before
             ' this one; with 4 songs the third shows 50.
-            ProgressBar1.Value = (100 * i) / bms_score_list.Count
+            ProgressBar1.Value = (100 * i) / song_list.Count
             ProgressBar1.Refresh()
 
             i += 1
@@ -537,8 +537,8 @@ NextList:
         Dim rank_n(8) As Integer
         Dim decide_n(4) As Integer
         Dim rival_status As VsRivalStatus
-        Dim groupGroup As TreeNode
-        Dim groupParent As TreeNode
+        Dim groupNode As TreeNode
+        Dim levelNode As TreeNode
         Dim last_num As Integer
 
         Dim rival_status_data As VsRivalStatus
@@ -571,23 +571,23 @@ NextList:
             ' text in the Order column.
             If TreeBmsGroupList.SelectedNode.Tag = "All" Then
                 'グループをすべて表示
-                groupGroup = TreeBmsGroupList.SelectedNode.Parent
-                last_num = groupGroup.GetNodeCount(False) - 1
+                groupNode = TreeBmsGroupList.SelectedNode.Parent
+                last_num = groupNode.GetNodeCount(False) - 1
                 DataTable1.Clear()
                 For i = 1 To last_num
                     lblState.Text = "Reading " & i & "/" & last_num
                     lblState.Refresh()
-                    MyScoreView(groupGroup.Nodes(i).Tag, groupGroup.Nodes(i).Text, UpdateMode, radioViewMyView2.Checked)
+                    MyScoreView(groupNode.Nodes(i).Tag, groupNode.Nodes(i).Text, UpdateMode, radioViewMyView2.Checked)
                     ' Lets the window process pending messages between groups.
                     Application.DoEvents()
                 Next
                 lblState.Text = "Read OK"
             Else
-                groupParent = TreeBmsGroupList.SelectedNode
+                levelNode = TreeBmsGroupList.SelectedNode
                 lblState.Text = "Reading "
                 lblState.Refresh()
                 DataTable1.Clear()
-                MyScoreView(groupParent.Tag, groupParent.Text, UpdateMode, radioViewMyView2.Checked)
+                MyScoreView(levelNode.Tag, levelNode.Text, UpdateMode, radioViewMyView2.Checked)
                 lblState.Text = "Read OK"
             End If
         End If
