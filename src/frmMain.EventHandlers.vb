@@ -43,12 +43,6 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim h As Integer
-        Dim row As Integer
-
-        Dim x As Integer
-        Dim y As Integer
-        Dim graphics As Drawing.Graphics
-        Dim Image As Drawing.Image
         Dim tmpMnuItem As ToolStripMenuItem
 
         For h = 0 To m_GridViewColumns.GetLength(0) - 1

@@ -535,7 +535,6 @@ NextList:
         Dim i As Integer
         Dim clear_n(8) As Integer
         Dim rank_n(8) As Integer
-        Dim decide_n(4) As Integer
         Dim rival_status As VsRivalStatus
         Dim groupNode As TreeNode
         Dim levelNode As TreeNode
